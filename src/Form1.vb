@@ -111,8 +111,8 @@ Public Class Form1
         Dim historys(1) As String
         Dim Reader As System.IO.StreamReader = New System.IO.StreamReader(loghis)
         ListView_his.Clear()
-        ListView_his.Columns.Add("Текущие имя", ListView_his.Width / 2, HorizontalAlignment.Left)
-        ListView_his.Columns.Add("Старое имя", ListView_his.Width / 2, HorizontalAlignment.Left)
+        ListView_his.Columns.Add("Текущие имя", ListView_his.Width \ 2, HorizontalAlignment.Left)
+        ListView_his.Columns.Add("Старое имя", ListView_his.Width \ 2, HorizontalAlignment.Left)
         Dim undo_data As String
         undo_data = Reader.ReadLine
         undo_data = Reader.ReadLine
