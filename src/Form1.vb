@@ -231,7 +231,7 @@ Public Class Form1
                 End If
                 Try
                     obj = jnd.Name
-                    jnd.MoveTo(Label_olddir.Text & name2)
+                    Rename(jnd.FullName, Label_olddir.Text & name2)
                     ' The log keeps bare names, and undo_sub adds the "\" separator itself.
                     If name2.StartsWith("\") Then name2 = name2.Substring(1)
                     sWrite.WriteLine(name2 & "*" & obj)
@@ -305,7 +305,7 @@ Public Class Form1
             End If
             Try
                 obj = currrname.Name
-                currrname.MoveTo(Label_undo_path.Text & "\" & ListView_his.Items.Item(i).SubItems(1).Text)
+                Rename(currrname.FullName, Label_undo_path.Text & "\" & ListView_his.Items.Item(i).SubItems(1).Text)
                 ' The pair is written reversed, so the first column stays the current name and
                 ' this log can itself be undone.
                 sWrite.WriteLine(ListView_his.Items.Item(i).SubItems(1).Text & "*" & obj)

@@ -120,6 +120,18 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub FoldersAreRenamedAndTheRenameUndone()
+        Open("a/", "b/")
+        form.ComboBox_obj.Text = "Папки"
+        form.TextBox_before.Text = "d"
+        form.MenuItem2.PerformClick()
+        Assert.Equal({"d0", "d1"}, Entries())
+        Assert.Equal("DR", File.ReadAllLines(log)(1))
+        Undo()
+        Assert.Equal({"a", "b"}, Entries())
+    End Sub
+
+    <Fact>
     Public Sub ProtectedNamesAreSkipped()
         Open("B.txt", "CalviRa.back", "D.txt")
         form.MenuItem2.PerformClick()
