@@ -224,7 +224,7 @@ Public Class Form1
                 jndr = Convert.ToInt64(NumericUpDown_start.Value + NumericUpDown_step.Value * ind)
                 name2 = Format(jndr, format_n)
                 name2 = TextBox_before.Text & name2 & TextBox_after.Text
-                If CheckBox_org_nam.Checked = True Then name2 = name2 & jnd.Name.Replace(jnd.Extension, "")
+                If CheckBox_org_nam.Checked = True Then name2 = name2 & Path.GetFileNameWithoutExtension(jnd.Name)
                 name2 = name2 & osn
                 If Label_olddir.Text.EndsWith("\") Then
                 Else : name2 = "\" & name2

@@ -132,6 +132,15 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub KeptOldNameDropsOnlyTheLastExtension()
+        Open("b", "a.txt.txt")
+        form.TextBox_mask.Text = "*"
+        form.CheckBox_org_nam.Checked = True
+        form.MenuItem2.PerformClick()
+        Assert.Equal({"0a.txt.txt", "1b"}, Entries())
+    End Sub
+
+    <Fact>
     Public Sub ProtectedNamesAreSkipped()
         Open("B.txt", "CalviRa.back", "D.txt")
         form.MenuItem2.PerformClick()
