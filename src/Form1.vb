@@ -236,16 +236,22 @@ Public Class Form1
                     If name2.StartsWith("\") Then name2 = name2.Substring(1)
                     sWrite.WriteLine(name2 & "*" & obj)
                 Catch ex As Exception
-                    ' A failed move raises the start value and retries the same object. This also
-                    ' shifts the numbers of all later objects.
+                    ' A move that fails on a taken name raises the start value and retries the same
+                    ' object. This also shifts the numbers of all later objects. Any other failure,
+                    ' or no start value left, is shown and the object keeps its name.
+                    If (File.Exists(Label_olddir.Text & name2) = False And Directory.Exists(Label_olddir.Text & name2) = False) Or jndr + NumericUpDown_step.Value > NumericUpDown_start.Maximum Then
+                        MsgBox("Не удалось переименовать " & obj & ". " & ex.Message, 16)
+                        Exit Do
+                    End If
                     NumericUpDown_start.Value = jndr + NumericUpDown_step.Value
                     Continue Do
                 End Try
                 Exit Do
             Loop
         Next
-        ' Leaves the start value past the last number used, so a new run continues the sequence.
-        NumericUpDown_start.Value = jndr + NumericUpDown_step.Value
+        ' Leaves the start value past the last number used, so a new run continues the sequence,
+        ' or at its maximum.
+        NumericUpDown_start.Value = Math.Min(jndr + NumericUpDown_step.Value, NumericUpDown_start.Maximum)
         sWrite.Close()
         Call inilv(System.IO.Path.GetTempPath() + "CalviRa.back") 'Заполняем Listview
         MsgBox("Готово!", 64)
@@ -310,8 +316,11 @@ Public Class Form1
                 ' this log can itself be undone.
                 sWrite.WriteLine(ListView_his.Items.Item(i).SubItems(1).Text & "*" & obj)
             Catch ex As Exception
+                ' The object keeps its current name, so its pair stays in the log as it was.
+                sWrite.WriteLine(ListView_his.Items.Item(i).Text & "*" & ListView_his.Items.Item(i).SubItems(1).Text)
                 scur = "Не удалось переименовать " & ListView_his.Items.Item(i).Text & _
                 ", объект с именем " & ListView_his.Items.Item(i).SubItems(1).Text & " уже существует."
+                If File.Exists(Label_undo_path.Text & "\" & ListView_his.Items.Item(i).SubItems(1).Text) = False And Directory.Exists(Label_undo_path.Text & "\" & ListView_his.Items.Item(i).SubItems(1).Text) = False Then scur = "Не удалось переименовать " & ListView_his.Items.Item(i).Text & ". " & ex.Message
                 MsgBox(scur, 16)
             End Try
         Next

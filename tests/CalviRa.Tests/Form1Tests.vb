@@ -158,6 +158,25 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub AMoveThatCannotBeRetriedIsReportedAndTheLogKept()
+        Open("a.txt", "b.txt", "999999.txt")
+        form.TextBox_mask.Text = "a.txt"
+        form.TextBox_before.Text = New String("x"c, 300)
+        form.NumericUpDown_start.Value = 999990
+        form.MenuItem2.PerformClick()
+        Assert.Contains(messages, Function(m) m.StartsWith("Не удалось переименовать a.txt"))
+        Assert.Equal(999991D, form.NumericUpDown_start.Value)
+
+        form.TextBox_mask.Text = "?.txt"
+        form.TextBox_before.Text = ""
+        form.NumericUpDown_start.Value = 999998
+        form.MenuItem2.PerformClick()
+        Assert.Equal({"999998.txt", "999999.txt", "b.txt"}, Entries())
+        Assert.Equal({"999998.txt*a.txt"}, File.ReadAllLines(log).Skip(8))
+        Assert.Equal(999998D, form.NumericUpDown_start.Value)
+    End Sub
+
+    <Fact>
     Public Sub AnUnreadableLogIsReportedAndNotUndone()
         File.WriteAllLines(log, {"CalviRa v1.0", "??"})
         Open("a.txt")
