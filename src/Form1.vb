@@ -22,10 +22,9 @@ Public Class Form1
     End Sub
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         If Label_olddir.Text = "\" Then
-            ' Style 1 shows OK/Cancel, and 2 means Cancel.
             If MsgBox("Вы пытаетесь переименовать объекты в корневом каталоге устройства." & _
                  "Это может привести к его неработоспособности или зависанию приложения." & _
-                 " Отмена этой операции будет невозможна. Все равно продолжить?", 1) = 2 Then
+                 " Отмена этой операции будет невозможна. Все равно продолжить?", MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then
                 Exit Sub
             End If
             Call renam()
@@ -170,17 +169,17 @@ Public Class Form1
         End If
         Array.Sort(objs)
         If objs.GetUpperBound(0) + 1 = 0 Then
-            MsgBox("Нет " & name1 & " удовлетворяющих маске.", 16)
+            MsgBox("Нет " & name1 & " удовлетворяющих маске.", MsgBoxStyle.Critical)
             Exit Sub
         ElseIf objs.GetUpperBound(0) > 8 Then
             If MsgBox("Переименовать " & (objs.GetUpperBound(0) + 1) & " " & name1 & _
-                " в директории " & Label_olddir.Text & "?", 1) = 2 Then Exit Sub
+                " в директории " & Label_olddir.Text & "?", MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
         Else
             For i As Long = 0 To objs.GetUpperBound(0)
                 osn = osn & New FileInfo(objs(i)).Name & vbCrLf
             Next
             If MsgBox("Переименовать следующие " & ComboBox_obj.Text.ToLower & _
-                ":" & vbCrLf & osn & "в директории " & Label_olddir.Text & " ?", 1) = 2 _
+                ":" & vbCrLf & osn & "в директории " & Label_olddir.Text & " ?", MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel _
                 Then Exit Sub
         End If
         'Создаем бэкап на случай если непонятки с переименованием приведут к загрузки всего устройства
@@ -212,7 +211,7 @@ Public Class Form1
                 Else : Exit For
                 End If
                 '----------'HSXP - Hard-Coded -- exp - Black-Protection
-            ElseIf (jnd.Extension = ".exe" Or jnd.Extension = ".dll" Or jnd.Extension = ".cpl") AndAlso MsgBox("Среди файлов удовлетворяющих маске обнаружен файл " & jnd.Name & ". Его переименование может привести к неработоспособности некоторых приложений или всего устройства. Переименовать его?", 4) = 7 Then
+            ElseIf (jnd.Extension = ".exe" Or jnd.Extension = ".dll" Or jnd.Extension = ".cpl") AndAlso MsgBox("Среди файлов удовлетворяющих маске обнаружен файл " & jnd.Name & ". Его переименование может привести к неработоспособности некоторых приложений или всего устройства. Переименовать его?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                 If ind < objs.GetUpperBound(0) Then
                     Continue For
                 Else : Exit For
@@ -240,7 +239,7 @@ Public Class Form1
                     ' object. This also shifts the numbers of all later objects. Any other failure,
                     ' or no start value left, is shown and the object keeps its name.
                     If (File.Exists(Label_olddir.Text & name2) = False And Directory.Exists(Label_olddir.Text & name2) = False) Or jndr + NumericUpDown_step.Value > NumericUpDown_start.Maximum Then
-                        MsgBox("Не удалось переименовать " & obj & ". " & ex.Message, 16)
+                        MsgBox("Не удалось переименовать " & obj & ". " & ex.Message, MsgBoxStyle.Critical)
                         Exit Do
                     End If
                     NumericUpDown_start.Value = jndr + NumericUpDown_step.Value
@@ -254,7 +253,7 @@ Public Class Form1
         NumericUpDown_start.Value = Math.Min(jndr + NumericUpDown_step.Value, NumericUpDown_start.Maximum)
         sWrite.Close()
         Call inilv(System.IO.Path.GetTempPath() + "CalviRa.back") 'Заполняем Listview
-        MsgBox("Готово!", 64)
+        MsgBox("Готово!", MsgBoxStyle.Information)
         ListBox_folders.Items.Clear()
 
         ListBox_folders.Items.Add("...")
@@ -277,7 +276,7 @@ Public Class Form1
                 i = ListView_his.Items.Count - 1
             End If
         Next
-        If MsgBox(undomsg, 1) = 2 Then Exit Sub
+        If MsgBox(undomsg, MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
         Dim sWrite As New StreamWriter(System.IO.Path.GetTempPath() + "CalviRa.back")
         sWrite.WriteLine("CalviRa v1.0")
         ' Folder operations are recognised by the label lengths set in inilv: "Переименование
@@ -302,7 +301,7 @@ Public Class Form1
                 If i < ListView_his.Items.Count - 1 Then Continue For
                 sWrite.Close()
                 Call inilv(System.IO.Path.GetTempPath() + "CalviRa.back")
-                MsgBox("Готово!", 64)
+                MsgBox("Готово!", MsgBoxStyle.Information)
                 ListBox_folders.Items.Clear()
 
                 ListBox_folders.Items.Add("...")
@@ -321,12 +320,12 @@ Public Class Form1
                 scur = "Не удалось переименовать " & ListView_his.Items.Item(i).Text & _
                 ", объект с именем " & ListView_his.Items.Item(i).SubItems(1).Text & " уже существует."
                 If File.Exists(Label_undo_path.Text & "\" & ListView_his.Items.Item(i).SubItems(1).Text) = False And Directory.Exists(Label_undo_path.Text & "\" & ListView_his.Items.Item(i).SubItems(1).Text) = False Then scur = "Не удалось переименовать " & ListView_his.Items.Item(i).Text & ". " & ex.Message
-                MsgBox(scur, 16)
+                MsgBox(scur, MsgBoxStyle.Critical)
             End Try
         Next
         sWrite.Close()
         Call inilv(System.IO.Path.GetTempPath() + "CalviRa.back")
-        MsgBox("Готово!", 64)
+        MsgBox("Готово!", MsgBoxStyle.Information)
         ListBox_folders.Items.Clear()
         ListBox_folders.Items.Add("...")
         Call reflist("")
