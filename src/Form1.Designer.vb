@@ -12,7 +12,7 @@ Partial Class Form1
     Friend WithEvents Label_Path As System.Windows.Forms.Label
     Friend WithEvents Label_olddir As System.Windows.Forms.Label
     Friend WithEvents ListBox_folders As System.Windows.Forms.ListBox
-    Friend WithEvents Name As System.Windows.Forms.TabPage
+    Friend WithEvents NewName As System.Windows.Forms.TabPage
     Friend WithEvents TextBox_mask As System.Windows.Forms.TextBox
     Friend WithEvents CheckBox_org_nam As System.Windows.Forms.CheckBox
     Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
@@ -62,7 +62,7 @@ Partial Class Form1
         Me.ColumnHeader_oldname = New System.Windows.Forms.ColumnHeader()
         Me.ColumnHeader_newname = New System.Windows.Forms.ColumnHeader()
         Me.Label_undo = New System.Windows.Forms.Label()
-        Me.Name = New System.Windows.Forms.TabPage()
+        Me.NewName = New System.Windows.Forms.TabPage()
         Me.TextBox_mask = New System.Windows.Forms.TextBox()
         Me.CheckBox_org_nam = New System.Windows.Forms.CheckBox()
         Me.NumericUpDown_range = New System.Windows.Forms.NumericUpDown()
@@ -90,7 +90,7 @@ Partial Class Form1
         'TabControl
         '
         Me.TabControl.Controls.Add(Me.Dir)
-        Me.TabControl.Controls.Add(Me.Name)
+        Me.TabControl.Controls.Add(Me.NewName)
         Me.TabControl.Controls.Add(Me.Undo)
         Me.TabControl.Controls.Add(Me.About)
         Me.TabControl.SelectedIndex = 0
@@ -187,25 +187,25 @@ Partial Class Form1
         Me.Label_undo.Size = New System.Drawing.Size(224, 16)
         Me.Label_undo.Text = "Содержание последней операции:"
         '
-        'Name
+        'NewName
         '
-        Me.Name.Controls.Add(Me.TextBox_mask)
-        Me.Name.Controls.Add(Me.CheckBox_org_nam)
-        Me.Name.Controls.Add(Me.NumericUpDown_range)
-        Me.Name.Controls.Add(Me.NumericUpDown_step)
-        Me.Name.Controls.Add(Me.NumericUpDown_start)
-        Me.Name.Controls.Add(Me.Label_range)
-        Me.Name.Controls.Add(Me.Label_step)
-        Me.Name.Controls.Add(Me.Label_start)
-        Me.Name.Controls.Add(Me.Label_count)
-        Me.Name.Controls.Add(Me.TextBox_after)
-        Me.Name.Controls.Add(Me.Label_after)
-        Me.Name.Controls.Add(Me.TextBox_before)
-        Me.Name.Controls.Add(Me.Label_before)
-        Me.Name.Controls.Add(Me.Label_Mask)
-        Me.Name.Location = New System.Drawing.Point(4, 4)
-        Me.Name.Size = New System.Drawing.Size(232, 238)
-        Me.Name.Text = "Имя"
+        Me.NewName.Controls.Add(Me.TextBox_mask)
+        Me.NewName.Controls.Add(Me.CheckBox_org_nam)
+        Me.NewName.Controls.Add(Me.NumericUpDown_range)
+        Me.NewName.Controls.Add(Me.NumericUpDown_step)
+        Me.NewName.Controls.Add(Me.NumericUpDown_start)
+        Me.NewName.Controls.Add(Me.Label_range)
+        Me.NewName.Controls.Add(Me.Label_step)
+        Me.NewName.Controls.Add(Me.Label_start)
+        Me.NewName.Controls.Add(Me.Label_count)
+        Me.NewName.Controls.Add(Me.TextBox_after)
+        Me.NewName.Controls.Add(Me.Label_after)
+        Me.NewName.Controls.Add(Me.TextBox_before)
+        Me.NewName.Controls.Add(Me.Label_before)
+        Me.NewName.Controls.Add(Me.Label_Mask)
+        Me.NewName.Location = New System.Drawing.Point(4, 4)
+        Me.NewName.Size = New System.Drawing.Size(232, 238)
+        Me.NewName.Text = "Имя"
         '
         'TextBox_mask
         '
