@@ -41,8 +41,8 @@ Partial Class Form1
     Protected WithEvents Label2 As System.Windows.Forms.Label
     Protected WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Protected WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ColumnHeader_curname As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader_oldname As System.Windows.Forms.ColumnHeader
-    Friend WithEvents ColumnHeader_newname As System.Windows.Forms.ColumnHeader
     Friend WithEvents Label_step As System.Windows.Forms.Label
 
     Private Sub InitializeComponent()
@@ -59,8 +59,8 @@ Partial Class Form1
         Me.Button_undo = New System.Windows.Forms.Button()
         Me.Label_undo_path = New System.Windows.Forms.Label()
         Me.ListView_his = New System.Windows.Forms.ListView()
+        Me.ColumnHeader_curname = New System.Windows.Forms.ColumnHeader()
         Me.ColumnHeader_oldname = New System.Windows.Forms.ColumnHeader()
-        Me.ColumnHeader_newname = New System.Windows.Forms.ColumnHeader()
         Me.Label_undo = New System.Windows.Forms.Label()
         Me.NewName = New System.Windows.Forms.TabPage()
         Me.TextBox_mask = New System.Windows.Forms.TextBox()
@@ -164,22 +164,22 @@ Partial Class Form1
         '
         'ListView_his
         '
+        Me.ListView_his.Columns.Add(Me.ColumnHeader_curname)
         Me.ListView_his.Columns.Add(Me.ColumnHeader_oldname)
-        Me.ListView_his.Columns.Add(Me.ColumnHeader_newname)
         Me.ListView_his.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.Nonclickable
         Me.ListView_his.Location = New System.Drawing.Point(8, 80)
         Me.ListView_his.Size = New System.Drawing.Size(224, 128)
         Me.ListView_his.View = System.Windows.Forms.View.Details
         '
+        'ColumnHeader_curname
+        '
+        Me.ColumnHeader_curname.Text = "Текущие имя"
+        Me.ColumnHeader_curname.Width = 98
+        '
         'ColumnHeader_oldname
         '
-        Me.ColumnHeader_oldname.Text = "Текущие имя"
-        Me.ColumnHeader_oldname.Width = 98
-        '
-        'ColumnHeader_newname
-        '
-        Me.ColumnHeader_newname.Text = "Старое имя"
-        Me.ColumnHeader_newname.Width = 114
+        Me.ColumnHeader_oldname.Text = "Старое имя"
+        Me.ColumnHeader_oldname.Width = 114
         '
         'Label_undo
         '
