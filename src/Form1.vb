@@ -261,7 +261,7 @@ Public Class Form1
     End Sub
 
     Public Sub undo_sub()
-        Dim currrname As FileInfo
+        Dim curname As FileInfo
         Dim obj, scur As String
         If Label_chto_undo.Text = "Ошибка в данных отмены" Or Label_chto_undo.Text = "Нет данных" Then
             Exit Sub
@@ -294,8 +294,8 @@ Public Class Form1
         sWrite.WriteLine("res")
         sWrite.WriteLine("res")
         For i As Integer = 0 To ListView_his.Items.Count - 1
-            currrname = New FileInfo(Label_undo_path.Text & "\" & ListView_his.Items.Item(i).Text)
-            If currrname.Exists = False And System.IO.Directory.Exists(Label_undo_path.Text & "\" & ListView_his.Items.Item(i).Text) = False Then
+            curname = New FileInfo(Label_undo_path.Text & "\" & ListView_his.Items.Item(i).Text)
+            If curname.Exists = False And System.IO.Directory.Exists(Label_undo_path.Text & "\" & ListView_his.Items.Item(i).Text) = False Then
                 ' Objects no longer present are skipped. If the last one is missing, the log is
                 ' closed and the views are reloaded here instead.
                 If i < ListView_his.Items.Count - 1 Then Continue For
@@ -309,8 +309,8 @@ Public Class Form1
                 Exit Sub
             End If
             Try
-                obj = currrname.Name
-                Rename(currrname.FullName, Label_undo_path.Text & "\" & ListView_his.Items.Item(i).SubItems(1).Text)
+                obj = curname.Name
+                Rename(curname.FullName, Label_undo_path.Text & "\" & ListView_his.Items.Item(i).SubItems(1).Text)
                 ' The pair is written reversed, so the first column stays the current name and
                 ' this log can itself be undone.
                 sWrite.WriteLine(ListView_his.Items.Item(i).SubItems(1).Text & "*" & obj)
