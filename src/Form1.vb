@@ -158,8 +158,8 @@ Public Class Form1
         Dim objs() As String
         Dim osn, obj, name1, name2 As String
         Dim ind As Long
-        Dim jndr As Long
-        Dim jnd As System.IO.FileInfo
+        Dim number As Long
+        Dim objinfo As System.IO.FileInfo
         If ComboBox_obj.Text = "Папки" Then
             objs = System.IO.Directory.GetDirectories(Label_olddir.Text, TextBox_mask.Text)
             name1 = "папок"
@@ -201,17 +201,17 @@ Public Class Form1
         format_n = StrDup(Convert.ToInt32(NumericUpDown_range.Value), "0")
         For ind = 0 To objs.GetUpperBound(0)
             osn = New FileInfo(objs(ind)).Extension ' Находим расширение файла
-            jnd = New FileInfo(objs(ind))
+            objinfo = New FileInfo(objs(ind))
             '---------------------------------------------не дать  переименовать данную программу---------------------------------
             '-----------------------------HBP - Hard-Coded -Black- Protection     --------------------------------------
-            If jnd.Name = "CalviRa.exe" Or jnd.Name = "CalviRa.back" Or jnd.Name = "RenamerMainIcon.ico" Or jnd.Name = "CalviRa" Or jnd.Name = "Program Files" Or jnd.Name = "Windows" Or jnd.Name = "Temp" Then
+            If objinfo.Name = "CalviRa.exe" Or objinfo.Name = "CalviRa.back" Or objinfo.Name = "RenamerMainIcon.ico" Or objinfo.Name = "CalviRa" Or objinfo.Name = "Program Files" Or objinfo.Name = "Windows" Or objinfo.Name = "Temp" Then
                 ' At the last index, Exit For and Continue For end the loop alike.
                 If ind < objs.GetUpperBound(0) Then
                     Continue For
                 Else : Exit For
                 End If
                 '----------'HSXP - Hard-Coded -- exp - Black-Protection
-            ElseIf (jnd.Extension = ".exe" Or jnd.Extension = ".dll" Or jnd.Extension = ".cpl") AndAlso MsgBox("Среди файлов удовлетворяющих маске обнаружен файл " & jnd.Name & ". Его переименование может привести к неработоспособности некоторых приложений или всего устройства. Переименовать его?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+            ElseIf (objinfo.Extension = ".exe" Or objinfo.Extension = ".dll" Or objinfo.Extension = ".cpl") AndAlso MsgBox("Среди файлов удовлетворяющих маске обнаружен файл " & objinfo.Name & ". Его переименование может привести к неработоспособности некоторых приложений или всего устройства. Переименовать его?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                 If ind < objs.GetUpperBound(0) Then
                     Continue For
                 Else : Exit For
@@ -220,17 +220,17 @@ Public Class Form1
             Do
                 ' The counter uses the index in the sorted list, so skipped entries leave gaps.
                 ' With start 5, step 2 and 3 digits, index 0 gives "005" and index 2 gives "009".
-                jndr = Convert.ToInt64(NumericUpDown_start.Value + NumericUpDown_step.Value * ind)
-                name2 = Format(jndr, format_n)
+                number = Convert.ToInt64(NumericUpDown_start.Value + NumericUpDown_step.Value * ind)
+                name2 = Format(number, format_n)
                 name2 = TextBox_before.Text & name2 & TextBox_after.Text
-                If CheckBox_org_nam.Checked = True Then name2 = name2 & Path.GetFileNameWithoutExtension(jnd.Name)
+                If CheckBox_org_nam.Checked = True Then name2 = name2 & Path.GetFileNameWithoutExtension(objinfo.Name)
                 name2 = name2 & osn
                 If Label_olddir.Text.EndsWith("\") Then
                 Else : name2 = "\" & name2
                 End If
                 Try
-                    obj = jnd.Name
-                    Rename(jnd.FullName, Label_olddir.Text & name2)
+                    obj = objinfo.Name
+                    Rename(objinfo.FullName, Label_olddir.Text & name2)
                     ' The log keeps bare names, and undo_sub adds the "\" separator itself.
                     If name2.StartsWith("\") Then name2 = name2.Substring(1)
                     sWrite.WriteLine(name2 & "*" & obj)
@@ -238,11 +238,11 @@ Public Class Form1
                     ' A move that fails on a taken name raises the start value and retries the same
                     ' object. This also shifts the numbers of all later objects. Any other failure,
                     ' or no start value left, is shown and the object keeps its name.
-                    If (File.Exists(Label_olddir.Text & name2) = False And Directory.Exists(Label_olddir.Text & name2) = False) Or jndr + NumericUpDown_step.Value > NumericUpDown_start.Maximum Then
+                    If (File.Exists(Label_olddir.Text & name2) = False And Directory.Exists(Label_olddir.Text & name2) = False) Or number + NumericUpDown_step.Value > NumericUpDown_start.Maximum Then
                         MsgBox("Не удалось переименовать " & obj & ". " & ex.Message, MsgBoxStyle.Critical)
                         Exit Do
                     End If
-                    NumericUpDown_start.Value = jndr + NumericUpDown_step.Value
+                    NumericUpDown_start.Value = number + NumericUpDown_step.Value
                     Continue Do
                 End Try
                 Exit Do
@@ -250,7 +250,7 @@ Public Class Form1
         Next
         ' Leaves the start value past the last number used, so a new run continues the sequence,
         ' or at its maximum.
-        NumericUpDown_start.Value = Math.Min(jndr + NumericUpDown_step.Value, NumericUpDown_start.Maximum)
+        NumericUpDown_start.Value = Math.Min(number + NumericUpDown_step.Value, NumericUpDown_start.Maximum)
         sWrite.Close()
         Call inilv(System.IO.Path.GetTempPath() + "CalviRa.back") 'Заполняем Listview
         MsgBox("Готово!", MsgBoxStyle.Information)
