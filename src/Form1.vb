@@ -220,7 +220,7 @@ Public Class Form1
             Do
                 ' The counter uses the index in the sorted list, so skipped entries leave gaps.
                 ' With start 5, step 2 and 3 digits, index 0 gives "005" and index 2 gives "009".
-                number = Convert.ToInt64(NumericUpDown_start.Value + NumericUpDown_step.Value * ind)
+                number = NumericUpDown_start.Value + NumericUpDown_step.Value * ind
                 name2 = Format(number, format_n)
                 name2 = TextBox_before.Text & name2 & TextBox_after.Text
                 If CheckBox_org_nam.Checked = True Then name2 = name2 & Path.GetFileNameWithoutExtension(objinfo.Name)
