@@ -107,7 +107,7 @@ Public Class Form1
         End If
     End Sub
     Public Sub inilv(ByVal loghis As String)
-        Dim historys(1) As String
+        Dim pair() As String
         Dim Reader As System.IO.StreamReader = New System.IO.StreamReader(loghis)
         ListView_his.Clear()
         ListView_his.Columns.Add("Текущие имя", ListView_his.Width \ 2, HorizontalAlignment.Left)
@@ -146,8 +146,8 @@ Public Class Form1
             If undo_data <> "" Then
                 ' "*" cannot appear in file names, so it splits each pair into current and old
                 ' name.
-                historys = undo_data.Split("*")
-                ListView_his.Items.Add(New ListViewItem(historys))
+                pair = undo_data.Split("*")
+                ListView_his.Items.Add(New ListViewItem(pair))
             End If
         Loop
         Reader.Close()
